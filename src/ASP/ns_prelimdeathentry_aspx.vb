@@ -12,6 +12,7 @@ Namespace ASP
     <Global.System.Runtime.CompilerServices.CompilerGlobalScope()>
     Public Class ns_prelimdeathentry_aspx
         Inherits Global.NS_PrelimDeathEntry
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -575,8 +576,10 @@ Namespace ASP
             ' panel is constructed.
             panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control9))
             panel.ID = "UpdatePanel1"
-            ' The height style is written as a plain attribute on the panel's rendered element.
-            CType(panel, IAttributeAccessor).SetAttribute("style", "height:100%;")
+            ' The height style is written as a plain attribute on the panel's rendered element, where
+            ' the framework's UpdatePanel takes attributes (Mono's does not implement IAttributeAccessor).
+            Dim panelAttributes As IAttributeAccessor = TryCast(CObj(panel), IAttributeAccessor)
+            If panelAttributes IsNot Nothing Then panelAttributes.SetAttribute("style", "height:100%;")
             ' Triggers are added after the template is assigned and before the panel is returned.
             ' They only take effect once the panel is placed in the form below.
             __BuildControl__control11(panel.Triggers)
