@@ -46,13 +46,13 @@ Partial Class NS_PrelimDeathEntry
                 Div_IP_Number.InnerText = IPNO
 
                 strAge = dtPatientDetails.Rows(0)("Gender") + "/"
-                If ((Not IsDBNull(dtPatientDetails.Rows(0)("PTN_YEARAGE"))) And (dtPatientDetails.Rows(0)("PTN_YEARAGE") > 0)) Then
+                If ((Not IsDBNull(dtPatientDetails.Rows(0)("PTN_YEARAGE"))) AndAlso (dtPatientDetails.Rows(0)("PTN_YEARAGE") > 0)) Then
                     If strAge <> "" Then
                         strAge = strAge + ""
                     End If
                     strAge = strAge & dtPatientDetails.Rows(0)("PTN_YEARAGE") & "Y "
                 End If
-                If ((Not IsDBNull(dtPatientDetails.Rows(0)("PTN_MONTHAGE"))) And (dtPatientDetails.Rows(0)("PTN_MONTHAGE") > 0)) Then
+                If ((Not IsDBNull(dtPatientDetails.Rows(0)("PTN_MONTHAGE"))) AndAlso (dtPatientDetails.Rows(0)("PTN_MONTHAGE") > 0)) Then
 
                     If strAge <> "" Then
 
@@ -64,7 +64,7 @@ Partial Class NS_PrelimDeathEntry
 
                 End If
 
-                If ((Not IsDBNull(dtPatientDetails.Rows(0)("PTN_DAYAGE"))) And (dtPatientDetails.Rows(0)("PTN_DAYAGE") > 0)) Then
+                If ((Not IsDBNull(dtPatientDetails.Rows(0)("PTN_DAYAGE"))) AndAlso (dtPatientDetails.Rows(0)("PTN_DAYAGE") > 0)) Then
 
                     If strAge <> "" Then
 

@@ -29,7 +29,7 @@ Public Class PrelimDeathEntryTests
 
     <Fact>
     Public Sub J1_AgeShowsOnlyPartsAboveZeroAndRoomIsBlankWithoutOne()
-        Dim ids = Site.SeedAdmission("mary jones", "F", 0, 3, 12, Nothing)
+        Dim ids = Site.SeedAdmission("mary jones", "F", Nothing, 3, 12, Nothing)
         Dim browser As New Site
         browser.SignIn()
         Dim page As String = browser.Open(ids(0), ids(1))

@@ -47,7 +47,7 @@ Public Class Site
     End Function
 
     ''' <summary>A new patient and admission by doctor D_T1; returns the patient and IP numbers.</summary>
-    Public Shared Function SeedAdmission(ByVal name As String, ByVal gender As String, ByVal years As Integer, ByVal months As Integer, ByVal days As Integer, ByVal room As String) As String()
+    Public Shared Function SeedAdmission(ByVal name As String, ByVal gender As String, ByVal years As Integer?, ByVal months As Integer, ByVal days As Integer, ByVal room As String) As String()
         Dim ptNo As String = "T" & Guid.NewGuid().ToString("N").Substring(0, 8)
         Sql("INSERT INTO DOCTOR VALUES ('D_T1', 'Asha Rao'), ('D_T2', 'Vikram Shah') ON CONFLICT DO NOTHING")
         Sql("INSERT INTO ROOM VALUES ('R_T1', 'Room T1') ON CONFLICT DO NOTHING")
