@@ -49,7 +49,7 @@ Namespace ASP
         End Property
 
         <DebuggerNonUserCode()>
-        Private Function __BuildControl__control2() As HtmlLink
+        Private Function __BuildControlPatientRecordStyleLink() As HtmlLink
             Dim link As New HtmlLink()
             link.Href = "../css/EMRPatientRecord.css"
             CType(link, IAttributeAccessor).SetAttribute("rel", "stylesheet")
@@ -58,7 +58,7 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Function __BuildControl__control3() As HtmlLink
+        Private Function __BuildControlNursingStyleLink() As HtmlLink
             Dim link As New HtmlLink()
             link.Href = "../css/NSStyle.css"
             CType(link, IAttributeAccessor).SetAttribute("rel", "stylesheet")
@@ -67,7 +67,7 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Function __BuildControl__control4() As HtmlLink
+        Private Function __BuildControlEMRStyleLink() As HtmlLink
             Dim link As New HtmlLink()
             link.Href = "../css/EMRStyle.css"
             CType(link, IAttributeAccessor).SetAttribute("rel", "stylesheet")
@@ -76,7 +76,7 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Function __BuildControl__control5() As HtmlLink
+        Private Function __BuildControlJQueryUIStyleLink() As HtmlLink
             Dim link As New HtmlLink()
             link.Href = "../jqueryui/css/cupertino/jquery-ui-1.10.0.custom.css"
             CType(link, IAttributeAccessor).SetAttribute("rel", "stylesheet")
@@ -85,7 +85,7 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Function __BuildControl__control6() As HtmlLink
+        Private Function __BuildControlDateTimePickerStyleLink() As HtmlLink
             Dim link As New HtmlLink()
             link.Href = "../CSS/jquery.datetimepicker.css"
             CType(link, IAttributeAccessor).SetAttribute("rel", "stylesheet")
@@ -94,7 +94,7 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Function __BuildControl__control7() As HtmlTitle
+        Private Function __BuildControlTitle() As HtmlTitle
             Dim title As New HtmlTitle()
             Dim parser As IParserAccessor = title
             parser.AddParsedSubObject(New LiteralControl("Preliminary Death Entry"))
@@ -106,23 +106,23 @@ Namespace ASP
             Dim head As New HtmlHead("head")
             Head1 = head
             head.ID = "Head1"
-            Dim link1 As HtmlLink = __BuildControl__control2()
+            Dim link1 As HtmlLink = __BuildControlPatientRecordStyleLink()
             Dim parser As IParserAccessor = head
             ' Stylesheets load in this order. Where rules conflict, a later file overrides an
             ' earlier one, and the datetimepicker sheet comes after the resource chunk.
             parser.AddParsedSubObject(link1)
-            Dim link2 As HtmlLink = __BuildControl__control3()
+            Dim link2 As HtmlLink = __BuildControlNursingStyleLink()
             parser.AddParsedSubObject(link2)
-            Dim link3 As HtmlLink = __BuildControl__control4()
+            Dim link3 As HtmlLink = __BuildControlEMRStyleLink()
             parser.AddParsedSubObject(link3)
-            Dim link4 As HtmlLink = __BuildControl__control5()
+            Dim link4 As HtmlLink = __BuildControlJQueryUIStyleLink()
             parser.AddParsedSubObject(link4)
             ' Head markup from the string resource sits between the jQuery UI sheet and the
             ' datetimepicker sheet. Moving the links changes what lies on each side of it.
             parser.AddParsedSubObject(Me.CreateResourceBasedLiteralControl(0, 457, True))
-            Dim link5 As HtmlLink = __BuildControl__control6()
+            Dim link5 As HtmlLink = __BuildControlDateTimePickerStyleLink()
             parser.AddParsedSubObject(link5)
-            Dim title As HtmlTitle = __BuildControl__control7()
+            Dim title As HtmlTitle = __BuildControlTitle()
             parser.AddParsedSubObject(title)
             ' This head chunk ends at 457+9412=9869, which is exactly where the first chunk of the
             ' panel content starts.
@@ -139,7 +139,7 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Sub __BuildControl__control8(ByVal __ctrl As Control)
+        Private Sub __BuildControlProgressTemplate(ByVal __ctrl As Control)
             Dim parser As IParserAccessor = __ctrl
             ' This literal is the whole progress template. It is created each time the progress
             ' element renders and holds no server controls.
@@ -152,7 +152,7 @@ Namespace ASP
             ' postback on the page, not only for UpdatePanel1.
             Dim progress As New UpdateProgress()
             divLoadMessage = progress
-            progress.ProgressTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control8))
+            progress.ProgressTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControlProgressTemplate))
             progress.ID = "divLoadMessage"
             Return progress
         End Function
@@ -379,7 +379,7 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Function __BuildControl__control10() As HtmlGenericControl
+        Private Function __BuildControlDeathCareDiv() As HtmlGenericControl
             Dim div As New HtmlGenericControl("div")
             div.TemplateControl = Me
             Dim parser As IParserAccessor = div
@@ -463,7 +463,7 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Sub __BuildControl__control9(ByVal __ctrl As Control)
+        Private Sub __BuildControlPanelContent(ByVal __ctrl As Control)
             Dim parser As IParserAccessor = __ctrl
             ' The resource chunks are (offset, length) pairs into one shared string resource, and
             ' each begins where the last ends: 0+457=457, 457+9412=9869, 9869+296=10165,
@@ -526,7 +526,7 @@ Namespace ASP
             Dim declaredByInput As HtmlInputText = __BuildControltxtDeclaredby()
             parser.AddParsedSubObject(declaredByInput)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    </td>" & vbCrLf & "                    <td>" & vbCrLf & "                          "))
-            Dim deathCareDiv As HtmlGenericControl = __BuildControl__control10()
+            Dim deathCareDiv As HtmlGenericControl = __BuildControlDeathCareDiv()
             parser.AddParsedSubObject(deathCareDiv)
             parser.AddParsedSubObject(New LiteralControl(vbCrLf & "                    </td>" & vbCrLf & "                </tr>" & vbCrLf & "            </table>" & vbCrLf & vbCrLf & "        </div>" & vbCrLf & vbCrLf & "                " & vbCrLf & "                    "))
             Dim docCodeHidden As HtmlInputHidden = __BuildControlhidDocCode()
@@ -550,7 +550,7 @@ Namespace ASP
         End Sub
 
         <DebuggerNonUserCode()>
-        Private Function __BuildControl__control12() As AsyncPostBackTrigger
+        Private Function __BuildControlCheckActFeeTrigger() As AsyncPostBackTrigger
             Dim trigger As New AsyncPostBackTrigger()
             ' ControlID must match the button ID exactly. An ID the UpdatePanel cannot resolve
             ' makes the trigger fail when the panel initialises.
@@ -562,8 +562,8 @@ Namespace ASP
         End Function
 
         <DebuggerNonUserCode()>
-        Private Sub __BuildControl__control11(ByVal __ctrl As UpdatePanelTriggerCollection)
-            Dim trigger As AsyncPostBackTrigger = __BuildControl__control12()
+        Private Sub __BuildControlPanelTriggers(ByVal __ctrl As UpdatePanelTriggerCollection)
+            Dim trigger As AsyncPostBackTrigger = __BuildControlCheckActFeeTrigger()
             __ctrl.Add(trigger)
         End Sub
 
@@ -574,7 +574,7 @@ Namespace ASP
             ' The content template is instantiated when the panel builds its children. The field
             ' assignments for the divs, hidden fields, inputs and btSave happen then, not when the
             ' panel is constructed.
-            panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControl__control9))
+            panel.ContentTemplate = New CompiledTemplateBuilder(New BuildTemplateMethod(AddressOf __BuildControlPanelContent))
             panel.ID = "UpdatePanel1"
             ' The height style is written as a plain attribute on the panel's rendered element, where
             ' the framework's UpdatePanel takes attributes (Mono's does not implement IAttributeAccessor).
@@ -582,7 +582,7 @@ Namespace ASP
             If panelAttributes IsNot Nothing Then panelAttributes.SetAttribute("style", "height:100%;")
             ' Triggers are added after the template is assigned and before the panel is returned.
             ' They only take effect once the panel is placed in the form below.
-            __BuildControl__control11(panel.Triggers)
+            __BuildControlPanelTriggers(panel.Triggers)
             Return panel
         End Function
 
