@@ -82,28 +82,19 @@ Partial Class NS_PrelimDeathEntry
                 dtBedDetails = objInPatient.GetPatientBedInfoById(IPNO, Request("CallFrom"))
 
                 Div_Admission_Date.InnerText = _genFun.GetDateString(dtBedDetails.Rows(0)("Admission_Date"), "dd/MM/yyyy hh:mm:ss tt")
-                Dim OutPutString As String
-                OutPutString = dtBedDetails.Rows(0)("Doctor_Name")
+                Dim strDoctorName As String
+                strDoctorName = dtBedDetails.Rows(0)("Doctor_Name")
 
-                Div_Doctor_Name.InnerText = "Dr. " + OutPutString
-                txtDeclaredby.Value = OutPutString
+                Div_Doctor_Name.InnerText = "Dr. " + strDoctorName
+                txtDeclaredby.Value = strDoctorName
                 hidDocCode.Value = dtBedDetails.Rows(0)("Doctor_Code")
-                Dim NursingStationOutPutString As String
-                NursingStationOutPutString = dtBedDetails.Rows(0)("Nursing_Station")
-                Div_Nursing_Station.InnerText = NursingStationOutPutString
+                Div_Nursing_Station.InnerText = dtBedDetails.Rows(0)("Nursing_Station")
 
-                Dim RTOutPutString As String
+                Div_Bed_Number.InnerText = dtBedDetails.Rows(0)("Bed_Number")
 
-                RTOutPutString = dtBedDetails.Rows(0)("Bed_Number")
-                Div_Bed_Number.InnerText = RTOutPutString
-                Dim RoomTypeOutPutString As String
-                Dim RoomOutPutString As String
-                RoomTypeOutPutString = dtBedDetails.Rows(0)("Room_Type")
-
-                Div_Room_Type.InnerText = RoomTypeOutPutString
+                Div_Room_Type.InnerText = dtBedDetails.Rows(0)("Room_Type")
                 If (Not IsDBNull(dtBedDetails.Rows(0)("RMC_DESC"))) Then
-                    RoomOutPutString = dtBedDetails.Rows(0)("RMC_DESC")
-                    Div_Room.InnerText = RoomOutPutString
+                    Div_Room.InnerText = dtBedDetails.Rows(0)("RMC_DESC")
                 Else
                     Div_Room.InnerText = ""
                 End If
@@ -205,14 +196,14 @@ Partial Class NS_PrelimDeathEntry
         End If
 
         If Request("PT_NO") <> "" Then
-            objNSPrelimDeathdto.PT_NO = Request("PT_NO").ToString().Trim()
+            objNSPrelimDeathdto.PT_NO = Request("PT_NO").Trim()
         End If
         If Request("IpNo") <> "" Then
-            objNSPrelimDeathdto.IP_NO = Request("IpNo").ToString().Trim()
+            objNSPrelimDeathdto.IP_NO = Request("IpNo").Trim()
         End If
         objNSPrelimDeathdto.OU_CODE = DirectCast(Session("OutletCode"), String)
         objNSPrelimDeathdto.US_CODE = DirectCast(Session("UserCode"), String)
-        DirectCast(objNSPrelimDeathdto, DTO).MultiHospitalCode = DirectCast(Session("HoCode"), String)
+        objNSPrelimDeathdto.MultiHospitalCode = DirectCast(Session("HoCode"), String)
         If hidPageMode.Value <> "E" Then
             If chkPrelimDeathEntry.Checked = True Then
                 objNSPrelimDeathdto.PDC_DEATHCARE = "Y"
