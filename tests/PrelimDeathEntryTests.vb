@@ -1,13 +1,13 @@
 Imports System.IO
 Imports Xunit
 
-''' <summary>One test a job of ../shared/JOBS.md, through the screen served by host/run.sh.</summary>
+''' <summary>Uses the screen served by host/run.sh over HTTP, as a browser does.</summary>
 Public Class PrelimDeathEntryTests
 
     Private Shared ReadOnly Yesterday As String = Site.FormatDate(Date.Now.AddDays(-1))
 
     <Fact>
-    Public Sub J1_OpensAdmittedPatient()
+    Public Sub OpensAdmittedPatient()
         Dim ids = Site.SeedAdmission("JOHN..SMITH", "M", 70, 2, 0, "R_T1")
         Dim browser As New Site
         browser.SignIn()
@@ -28,7 +28,7 @@ Public Class PrelimDeathEntryTests
     End Sub
 
     <Fact>
-    Public Sub J1_AgeShowsOnlyPartsAboveZeroAndRoomIsBlankWithoutOne()
+    Public Sub AgeShowsOnlyPartsAboveZeroAndRoomIsBlankWithoutOne()
         Dim ids = Site.SeedAdmission("mary jones", "F", Nothing, 3, 12, Nothing)
         Dim browser As New Site
         browser.SignIn()
@@ -38,7 +38,7 @@ Public Class PrelimDeathEntryTests
     End Sub
 
     <Fact>
-    Public Sub J2_ReopensStoredEntry()
+    Public Sub ReopensStoredEntry()
         Dim ids = Site.SeedAdmission("ANIL", "M", 50, 0, 0, "R_T1")
         Dim slno = Site.Sql("INSERT INTO PRELIM_DEATH_ENTRY (PT_NO, IP_NO, PDD_DEATHDATE, PDC_DECLAREDDOCODE, PDC_DEATHCARE, PDC_DEATHCAREUSCODE, PDD_DEATHCAREDATE)" &
                             " VALUES (@p0, @p1, '2026-12-05 18:45:10', 'D_T2', 'Y', 'U_OLD', '2026-12-05 18:45:10') RETURNING PDN_SLNO", ids(0), ids(1))
@@ -54,7 +54,7 @@ Public Class PrelimDeathEntryTests
     End Sub
 
     <Fact>
-    Public Sub J3_SaveStoresNewEntry()
+    Public Sub SaveStoresNewEntry()
         Dim ids = Site.SeedAdmission("RAVI", "M", 60, 0, 0, "R_T1")
         Dim browser As New Site
         browser.SignIn()
@@ -68,7 +68,7 @@ Public Class PrelimDeathEntryTests
     End Sub
 
     <Fact>
-    Public Sub J4_SaveUpdatesEntryKeepingEarlierDeathCareUser()
+    Public Sub SaveUpdatesEntryKeepingEarlierDeathCareUser()
         Dim ids = Site.SeedAdmission("SITA", "F", 80, 0, 0, "R_T1")
         Dim first As New Site
         first.SignIn("U_OLD")
@@ -88,7 +88,7 @@ Public Class PrelimDeathEntryTests
     End Sub
 
     <Fact>
-    Public Sub J5_RefusesBadInputAndStoresNothing()
+    Public Sub RefusesBadInputAndStoresNothing()
         Dim ids = Site.SeedAdmission("GOPAL", "M", 40, 0, 0, "R_T1")
         Dim browser As New Site
         browser.SignIn()
@@ -102,7 +102,7 @@ Public Class PrelimDeathEntryTests
     End Sub
 
     <Fact>
-    Public Sub J6_SendsVisitorWithoutSessionToSignInAndBack()
+    Public Sub SendsVisitorWithoutSessionToSignInAndBack()
         Dim ids = Site.SeedAdmission("HARI", "M", 30, 0, 0, "R_T1")
         Dim browser As New Site
         Dim screen As String = "/NS/PrelimDeathEntry.aspx?Pt_No=" & ids(0) & "&IpNo=" & ids(1)
@@ -115,7 +115,7 @@ Public Class PrelimDeathEntryTests
     End Sub
 
     <Fact>
-    Public Sub J7_LogsLoadFailureAndStillAnswers()
+    Public Sub LogsLoadFailureAndStillAnswers()
         Dim log As String = Path.Combine(Site.WebRoot, Site.Setting("LogFile").Replace("~/", ""))
         Dim before As Long = If(File.Exists(log), New FileInfo(log).Length, 0)
         Dim browser As New Site
